@@ -233,6 +233,7 @@ Public Class frmMain
             Next
             ' Only the children's text is appended, not the parent's title line.
             IO.File.AppendAllText(Application.StartupPath & "\archive.txt", sOut)
+            enableArchiveButton()
             clearMNUTags()
         Catch ex As Exception
             clearMNUTags()
@@ -596,6 +597,7 @@ Public Class frmMain
             Try
                 If sArchiveFile.Trim <> "" Then
                     IO.File.AppendAllText(System.Windows.Forms.Application.StartupPath & "\archive.txt", sArchiveFile)
+                    enableArchiveButton()
                 End If
             Catch ex As Exception
                 handleError("Error auto saving URLs to archive.", ex)
@@ -747,20 +749,20 @@ Public Class frmMain
 
         Dim lcData As List(Of linkcount) = countlinks()
 
-        Dim iCount As Integer = 1
-        Dim inNumber(iCount) As Integer
-        Dim sName(iCount) As String
+        Dim iCount As Integer = 0
+        Dim inNumber(-1) As Integer
+        Dim sName(-1) As String
 
         For Each lNode In lcData
             ' Domains with a single link are left off the chart, which is why the tooltip speaks
             ' of ">1 links" percentages.
             If lNode.count > 1 Then
+                ReDim Preserve sName(iCount)
+                ReDim Preserve inNumber(iCount)
                 inNumber(iCount) = lNode.count
                 sName(iCount) = lNode.link
 
                 iCount = iCount + 1
-                ReDim Preserve sName(iCount)
-                ReDim Preserve inNumber(iCount)
             End If
         Next
         chtStats.Series(0).Points.DataBindXY(sName, inNumber)
@@ -1004,9 +1006,9 @@ Public Class frmMain
                 ' message.
                 If node.Tag <> "" Then
                     Dim uriResult As Uri = Nothing
-                    Dim validUri As Boolean = System.Uri.TryCreate(node.Tag, System.UriKind.RelativeOrAbsolute, uriResult)
+                    Dim validUri As Boolean = System.Uri.TryCreate(node.Text, System.UriKind.RelativeOrAbsolute, uriResult)
                     If validUri Then
-                        execFile(node.Tag, "")
+                        execFile(node.Text, "")
                     End If
                 Else
                     MessageBox.Show("Cannot open this type of link.")
@@ -1266,6 +1268,7 @@ Public Class frmMain
             Dim x As Windows.Forms.DialogResult = MessageBox.Show("Clear archive?", "Clear archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
             If x = Windows.Forms.DialogResult.OK Then
                 saveStringToFile("", System.Windows.Forms.Application.StartupPath & "\archive.txt")
+                enableArchiveButton()
             End If
         Catch ex As Exception
             handleError("Error loading archive.", ex)

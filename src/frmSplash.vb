@@ -5,7 +5,7 @@ Partial Public NotInheritable Class frmSplash
         Me.ApplicationTitle.ForeColor = System.Drawing.Color.White
         ' bg.jpg must sit beside the executable, or Image.FromFile throws and the form fails to
         ' load.
-        Me.MainLayoutPanel.BackgroundImage = Image.FromFile(Application.StartupPath & "\bg.jpg")
+        Me.MainLayoutPanel.BackgroundImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, "bg.jpg"))
 
         ' Version.Text starts as the designer's format string, so the minor number is padded to
         ' two digits: version 1.5 shows "Version 1.05".

@@ -165,6 +165,12 @@ Module mFunctions
     Public Sub execFile(ByVal FileName As String, Optional sArguments As String = "")
         Dim GetCOmmand As New Process
         With GetCOmmand
+            ' Mono's shell execute on Unix opens no URL or mailto: address, so a target that is not
+            ' a file goes to xdg-open as its argument.
+            If Environment.OSVersion.Platform = PlatformID.Unix AndAlso Not IO.File.Exists(FileName) Then
+                sArguments = """" & FileName & """"
+                FileName = "xdg-open"
+            End If
             .StartInfo.FileName = FileName
             ' Shell execute lets FileName be a document or URL opened by its associated program.
             ' Dispose frees only the handle, and the started process keeps running.
@@ -186,7 +192,7 @@ Module mFunctions
             cAddress = cAddress & IIf(Subject = "", "?", "&") & "body=" & Body
         End If
         Try
-            Process.Start(cAddress)
+            execFile(cAddress)
         Catch
             ' Launch failures such as no registered mail handler give False instead of throwing.
             openEmail = False
