@@ -31,13 +31,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             MyBase.OnPaint(e)
             If Series.Count = 0 OrElse Series(0).Points.Count = 0 Then Return
             Dim points As DataPointCollection = Series(0).Points
-            Dim format As New StringFormat()
-            Dim labelSpace As Single = Font.Height
-            If ChartAreas.Count > 0 AndAlso ChartAreas(0).AxisX.TextOrientation = TextOrientation.Rotated90 Then
-                format.FormatFlags = StringFormatFlags.DirectionVertical
-                labelSpace = points.Max(Function(p) e.Graphics.MeasureString(p.AxisLabel, Font).Width)
-            End If
-            labelSpace = Math.Min(labelSpace, Height / 2)
+            Dim format As New StringFormat With {.Alignment = StringAlignment.Center}
+            Dim labelSpace As Single = Math.Min(Font.Height * 3, Height / 2)
             Dim largest As Double = points.Max(Function(p) p.YValues(0))
             Dim slot As Single = Width / points.Count
             For i As Integer = 0 To points.Count - 1
