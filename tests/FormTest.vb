@@ -11,13 +11,18 @@ Public MustInherit Class FormTest
     Implements IDisposable
 
     Protected Shared ReadOnly Archive As String = Path.Combine(Application.StartupPath, "archive.txt")
+    ' The tests' own files, and the folder the file dialogs open in. It holds no picture, since Mono's
+    ' file dialog can deadlock on closing while it still draws thumbnails.
+    Protected Shared ReadOnly Work As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "linkstats-tests")).FullName
     Protected ReadOnly Answers As New Queue(Of String)
     Protected ReadOnly Messages As New List(Of String)
     Protected ReadOnly Main As frmMain
     Private WithEvents dialogTimer As New Timer With {.Interval = 100}
+    Private ReadOnly drawn As New HashSet(Of Form)
 
     Protected Sub New()
         File.Delete(Archive)
+        Environment.CurrentDirectory = Work
         dialogTimer.Start()
         Main = New frmMain
         Main.Show()
@@ -26,7 +31,8 @@ Public MustInherit Class FormTest
 
     Private Sub dialogTimer_Tick(sender As Object, e As EventArgs) Handles dialogTimer.Tick
         For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If Not dialog.Modal Then Continue For
+            ' A dialog is answered on the tick after it is first seen, once it has drawn itself.
+            If Not dialog.Modal OrElse drawn.Add(dialog) Then Continue For
             Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Messages.Add(If(text Is Nothing, dialog.Text, text.GetValue(dialog)))
             Dim answer() As String = If(Answers.Count > 0, Answers.Dequeue(), "").Split("|"c)
@@ -54,10 +60,11 @@ Public MustInherit Class FormTest
 
     ''' <summary>Loads a file of these lines through "Load file" and its file dialog.</summary>
     Protected Sub LoadFile(ParamArray lines() As String)
-        Dim links As String = Path.Combine(Path.GetTempPath(), "links.txt")
+        Dim links As String = Path.Combine(Work, "links.txt")
         File.WriteAllLines(links, lines)
         Answers.Enqueue("Open|" & links)
         Click(Main.btnDataLoadFile)
+        Messages.Remove("Open")
     End Sub
 
     Protected Shared ReadOnly Sample() As String = {
@@ -106,7 +113,7 @@ Public MustInherit Class FormTest
 
     ''' <summary>Runs the action with a stand-in xdg-open on PATH and returns the target it was given.</summary>
     Protected Shared Function Opened(action As Action) As String
-        Dim bin As String = Path.Combine(Path.GetTempPath(), "linkstats-bin")
+        Dim bin As String = Path.Combine(Work, "bin")
         Dim log As String = Path.Combine(bin, "opened.txt")
         Directory.CreateDirectory(bin)
         File.Delete(log)
