@@ -13,7 +13,9 @@ Public Class StartTests
         Dim about As String = Main.txtAboutText.Text
         Assert.Contains("TLDS: (20)" & vbNewLine & ".aero, .asia,", about)
         Assert.Contains("CCTLDS: (" & New frmMain.LSTLDS().loadtldccs().Count & ")" & vbNewLine & ".ac, .ad,", about)
-        Assert.Contains("Supported uris: (12)" & vbNewLine & "file, ftp, gopher, http, https,", about)
+        Dim uris As List(Of String) = File.ReadAllLines(Path.Combine(Application.StartupPath, "uris.txt")).ToList()
+        uris.Sort()
+        Assert.Contains("Supported uris: (" & uris.Count & ")" & vbNewLine & String.Join(", ", uris) & ", ", about)
         Assert.Contains("Supported file extensions: (41)" & vbNewLine & "7z  -  7Zip compressed archive, asp  -  Active Server Page,", about)
     End Sub
 
