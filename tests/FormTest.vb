@@ -111,6 +111,12 @@ Public MustInherit Class FormTest
         Return menu.MenuItems.Cast(Of MenuItem).Where(Function(m) m.Visible).Select(Function(m) m.Text).ToList()
     End Function
 
+    ''' <summary>Right-clicks the node, then chooses the named item of the menu that shows.</summary>
+    Protected Sub Choose(node As TreeNode, item As String)
+        RightClick(node)
+        CType(Field(item), MenuItem).PerformClick()
+    End Sub
+
     ''' <summary>Runs the action with a stand-in xdg-open on PATH and returns the target it was given.</summary>
     Protected Shared Function Opened(action As Action) As String
         Dim bin As String = Path.Combine(Work, "bin")

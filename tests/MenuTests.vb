@@ -3,10 +3,6 @@ Public Class MenuTests
 
     Private Const Page As String = "<html><head><title>Links page</title></head><body>{url}a.html http://localhost/x</body></html>"
 
-    Private Function Item(name As String) As MenuItem
-        Return Field(name)
-    End Function
-
     Private Function Children(node As TreeNode) As String
         Return String.Concat(node.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text & vbNewLine))
     End Function
@@ -23,18 +19,16 @@ Public Class MenuTests
                       "Append URL to archive"}, RightClick(Node(Main.tvStats, "File", "PDF", "http")))
         Dim title As TreeNode = Node(Main.tvStats, "Total domains")
         Assert.Equal({"Copy node data to clipboard.", "Save node data to text file.", "Append node data to archive."}, RightClick(title))
-        Assert.Equal(Children(title), Item("mnuCopyNodeData").Tag)
+        Assert.Equal(Children(title), Field("mnuCopyNodeData").Tag)
     End Sub
 
     <Fact>
     Public Sub CopyItemsPutTheNodeAndItsDataOnTheClipboard()
         LoadFile(Sample)
-        RightClick(Node(Main.tvStats, "Total links", "http://www.alpha.com/blog"))
-        Item("mnuCopy").PerformClick()
+        Choose(Node(Main.tvStats, "Total links", "http://www.alpha.com/blog"), "mnuCopy")
         Assert.Equal("http://www.alpha.com/blog", Clipboard.GetText())
         Dim title As TreeNode = Node(Main.tvStats, "Total domains")
-        RightClick(title)
-        Item("mnuCopyNodeData").PerformClick()
+        Choose(title, "mnuCopyNodeData")
         Assert.Equal(Children(title), Clipboard.GetText())
         Assert.Equal({"http://www.alpha.com/blog" & vbNewLine & "Data copied to clipboard.", "Data copied to clipboard."}, Messages)
     End Sub
@@ -43,11 +37,9 @@ Public Class MenuTests
     Public Sub GetTitleAndGetIpReportAndCopyTheirAnswer()
         Using server As New PageServer(Page)
             Main.scanURL(server.Url)
-            RightClick(Node(Main.tvStats, "Total links", server.Url))
-            Item("mnuGetTitle").PerformClick()
+            Choose(Node(Main.tvStats, "Total links", server.Url), "mnuGetTitle")
             Assert.Equal("URL: " & server.Url & "a.html" & vbNewLine & "Title: Links page", Clipboard.GetText())
-            RightClick(Node(Main.tvStats, "Total links", "http://localhost/x"))
-            Item("mnuGetIP").PerformClick()
+            Choose(Node(Main.tvStats, "Total links", "http://localhost/x"), "mnuGetIP")
             Assert.Equal("http://localhost/x" & vbNewLine & "127.0.0.1", Clipboard.GetText())
             Assert.Equal(2, Messages.Count)
         End Using
@@ -57,8 +49,7 @@ Public Class MenuTests
     Public Sub GetSourceFillsTheSourceTab()
         Using server As New PageServer(Page)
             Main.scanURL(server.Url)
-            RightClick(Node(Main.tvStats, "Total links", server.Url))
-            Item("mnuGetSource").PerformClick()
+            Choose(Node(Main.tvStats, "Total links", server.Url), "mnuGetSource")
             Assert.Equal(Page.Replace("{url}", server.Url), Main.txtSourcePageSource.Text)
             Assert.Equal(server.Url & "a.html", Main.lblSourceURL.Text)
             Assert.Same(Main.tpSource, Main.tcTab.SelectedTab)
@@ -71,16 +62,14 @@ Public Class MenuTests
         Using server As New PageServer(Page)
             Main.scanURL(server.Url)
             File.Delete(target)
-            RightClick(Node(Main.tvStats, "Total links", server.Url))
             Answers.Enqueue("Save|" & target)
-            Item("mnuDownloadURL").PerformClick()
+            Choose(Node(Main.tvStats, "Total links", server.Url), "mnuDownloadURL")
             Assert.Equal(Page.Replace("{url}", server.Url) & vbLf, File.ReadAllText(target))
         End Using
         File.Delete(target)
         Dim title As TreeNode = Node(Main.tvStats, "Total links")
-        RightClick(title)
         Answers.Enqueue("Save|" & target)
-        Item("mnuExportNodeToTextFile").PerformClick()
+        Choose(title, "mnuExportNodeToTextFile")
         Assert.Equal(Children(title) & vbLf, File.ReadAllText(target))
     End Sub
 
@@ -88,11 +77,9 @@ Public Class MenuTests
     Public Sub AppendItemsWriteTheArchiveAndEnableLoadArchive()
         LoadFile(Sample)
         Dim title As TreeNode = Node(Main.tvStats, "Total domains")
-        RightClick(title)
-        Item("mnuExportNodeToArchive").PerformClick()
+        Choose(title, "mnuExportNodeToArchive")
         Assert.True(Main.btnLoadArchive.Enabled)
-        RightClick(Node(Main.tvStats, "Total links", "http://gamma.org/"))
-        Item("mnuAddToArchive").PerformClick()
+        Choose(Node(Main.tvStats, "Total links", "http://gamma.org/"), "mnuAddToArchive")
         Assert.Equal(Children(title) & "http://gamma.org/" & vbNewLine, File.ReadAllText(Archive))
     End Sub
 
@@ -100,8 +87,7 @@ Public Class MenuTests
     Public Sub MineLinksFromUrlLoadsThePageInThisWindow()
         Using server As New PageServer("{url}one {url}two")
             LoadFile(server.Url & "page")
-            RightClick(Node(Main.tvStats, "Total links", server.Url))
-            Item("mnuGetLinksFromURL").PerformClick()
+            Choose(Node(Main.tvStats, "Total links", server.Url), "mnuGetLinksFromURL")
             Assert.Equal("Total links : 2", Main.tvStats.Nodes(0).Text)
         End Using
     End Sub

@@ -2,8 +2,7 @@ Public Class PreviewTests
     Inherits FormTest
 
     Private Function Preview(node As TreeNode, item As String) As String
-        RightClick(node)
-        Return Opened(Sub() CType(Field(item), MenuItem).PerformClick())
+        Return Opened(Sub() Choose(node, item))
     End Function
 
     <Fact>
@@ -25,8 +24,7 @@ Public Class PreviewTests
     <Fact>
     Public Sub BuiltInPreviewShowsTheBrowserTab()
         LoadFile(Sample)
-        RightClick(Node(Main.tvStats, "Total links", "http://www.alpha.com/blog"))
-        CType(Field("mnuPreviewBrowserInApp"), MenuItem).PerformClick()
+        Choose(Node(Main.tvStats, "Total links", "http://www.alpha.com/blog"), "mnuPreviewBrowserInApp")
         Assert.Same(Main.tpBrowser, Main.tcTab.SelectedTab)
     End Sub
 
