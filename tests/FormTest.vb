@@ -117,21 +117,31 @@ Public MustInherit Class FormTest
         CType(Field(item), MenuItem).PerformClick()
     End Sub
 
-    ''' <summary>Runs the action with a stand-in xdg-open on PATH and returns the target it was given.</summary>
-    Protected Shared Function Opened(action As Action) As String
-        Dim bin As String = Path.Combine(Work, "bin")
-        Dim log As String = Path.Combine(bin, "opened.txt")
-        Directory.CreateDirectory(bin)
-        File.Delete(log)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & log & ".tmp"" && mv """ & log & ".tmp"" """ & log & """" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
-        action()
+    ''' <summary>Writes an executable script that records its first argument for Recorded.</summary>
+    Protected Shared Sub WriteRecorder(script As String)
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & script & ".tmp"" && mv """ & script & ".tmp"" """ & script & ".out""" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        File.Delete(script & ".out")
+    End Sub
+
+    ''' <summary>What the script recorded, waited for up to five seconds; Nothing if it never ran.</summary>
+    Protected Shared Function Recorded(script As String) As String
         For i As Integer = 1 To 50
-            If File.Exists(log) Then Return File.ReadAllText(log).Trim()
+            If File.Exists(script & ".out") Then Return File.ReadAllText(script & ".out").Trim()
             Threading.Thread.Sleep(100)
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>Runs the action with a stand-in xdg-open on PATH and returns the target it was given.</summary>
+    Protected Shared Function Opened(action As Action) As String
+        Dim xdgOpen As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Work, "bin")).FullName, "xdg-open")
+        WriteRecorder(xdgOpen)
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(Path.GetDirectoryName(xdgOpen) & ":") Then
+            Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(xdgOpen) & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        action()
+        Return Recorded(xdgOpen)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -51,15 +51,9 @@ Public Class RuleTests
     <Fact>
     Public Sub ExecFileStartsAnExistingProgramItself()
         Dim script As String = Path.Combine(Work, "started.sh")
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & script & ".out""" & vbLf)
-        Process.Start("chmod", "+x " & script).WaitForExit()
-        File.Delete(script & ".out")
+        WriteRecorder(script)
         execFile(script, "http://a.example/")
-        For i As Integer = 1 To 50
-            If File.Exists(script & ".out") AndAlso File.ReadAllText(script & ".out") <> "" Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal("http://a.example/", File.ReadAllText(script & ".out").Trim())
+        Assert.Equal("http://a.example/", Recorded(script))
     End Sub
 
     <Fact>
