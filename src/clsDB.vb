@@ -77,8 +77,10 @@ Public Class clsDB
         Catch ex As Exception
             Debug.WriteLine(ex.Message)
             Debug.WriteLine(sSql)
+            Throw
+        Finally
+            disconnect()
         End Try
-        disconnect()
     End Sub
 
     Sub doDelete(ByVal sTable As String, ByVal sIDField As String, ByVal iID As Integer)

@@ -1016,7 +1016,7 @@ Public Class frmMain
                 Exit Sub
             End If
         Catch ex As Exception
-            Console.Write(ex.Message)
+            handleError("Error previewing URL.", ex)
         End Try
     End Sub
 
@@ -1096,6 +1096,7 @@ Public Class frmMain
             End If
             If downloadFileToFilePath(sURL, sFile) Then
                 LoadLinkFile(sFile)
+                IO.File.Delete(sFile)
             End If
         Catch ex As Exception
             handleError("Error scanning URL. (scanURL)", ex)
@@ -1621,7 +1622,7 @@ Public Class frmMain
             sCCTLDS.Add(".bw")
             sCCTLDS.Add(".by")
             sCCTLDS.Add(".bz")
-            sCCTLDS.Add(".ba")
+            sCCTLDS.Add(".ca")
             sCCTLDS.Add(".cat")
             sCCTLDS.Add(".cc")
             sCCTLDS.Add(".cd")
@@ -1763,7 +1764,6 @@ Public Class frmMain
             sCCTLDS.Add(".ph")
             sCCTLDS.Add(".pk")
             sCCTLDS.Add(".pl")
-            sCCTLDS.Add(".pm")
             sCCTLDS.Add(".pm")
             sCCTLDS.Add(".pn")
             sCCTLDS.Add(".pr")

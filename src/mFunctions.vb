@@ -83,8 +83,8 @@ Module mFunctions
     End Function
     Public Function getIP(ByVal sURL) As String
         Try
-            If sURL.Contains("http://") Then
-                Return Dns.GetHostEntry(sURL.Replace("http://", String.Empty)).AddressList(0).ToString
+            If sURL.Contains("://") Then
+                Return Dns.GetHostEntry(New Uri(sURL).Host).AddressList(0).ToString
             Else
                 Return Dns.GetHostEntry(sURL).AddressList(0).ToString
             End If
@@ -186,10 +186,10 @@ Module mFunctions
         Dim cAddress As String = EmailAddress
         If (LCase(Left(cAddress, 7)) <> "mailto:") Then cAddress = "mailto:" & cAddress
         If (Subject <> "") Then
-            cAddress = cAddress & "?subject=" & Subject
+            cAddress = cAddress & "?subject=" & Uri.EscapeDataString(Subject)
         End If
         If (Body <> "") Then
-            cAddress = cAddress & IIf(Subject = "", "?", "&") & "body=" & Body
+            cAddress = cAddress & IIf(Subject = "", "?", "&") & "body=" & Uri.EscapeDataString(Body)
         End If
         Try
             execFile(cAddress)
@@ -238,7 +238,7 @@ Module mFunctions
             ' ".txt" is added before cleaning, so "a:b" becomes "a_b.txt".
             .FileName = mFunctions.validateFilename(sDefaultFileName & ".txt")
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                mFunctions.saveStringToFile(sString, .FileName)
+                saveStringToFileShowSaveDialog = mFunctions.saveStringToFile(sString, .FileName)
             End If
         End With
     End Function
@@ -291,7 +291,7 @@ Module mFunctions
                 If sFileContents = "" Then
                     Return False
                 End If
-                mFunctions.saveStringToFile(sFileContents, sFileSavePath)
+                If Not mFunctions.saveStringToFile(sFileContents, sFileSavePath) Then Return False
             End If
             Return True
         Catch ex As Exception
@@ -319,7 +319,7 @@ Module mFunctions
     End Function
     Public Function softwareVersion() As String
         Dim oVersion = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
-        Return oVersion.Major & "." & oVersion.Minor & "." & oVersion.Revision
+        Return oVersion.Major & "." & oVersion.Minor & "." & oVersion.Build
     End Function
 
     Public Function textFileToList(ByVal sTextFile As String) As List(Of String)

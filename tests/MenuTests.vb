@@ -41,7 +41,9 @@ Public Class MenuTests
             Assert.Equal("URL: " & server.Url & "a.html" & vbNewLine & "Title: Links page", Clipboard.GetText())
             Choose(Node(Main.tvStats, "Total links", "http://localhost/x"), "mnuGetIP")
             Assert.Equal("http://localhost/x" & vbNewLine & "127.0.0.1", Clipboard.GetText())
-            Assert.Equal(2, Messages.Count)
+            Choose(Node(Main.tvStats, "Total links", server.Url), "mnuGetIP")
+            Assert.Equal(server.Url & "a.html" & vbNewLine & "127.0.0.1", Clipboard.GetText())
+            Assert.Equal(3, Messages.Count)
         End Using
     End Sub
 

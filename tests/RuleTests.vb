@@ -29,6 +29,10 @@ Public Class RuleTests
         Assert.False(saveStringToFile("x", Path.Combine(Work, "missing", "x.txt")))
         Assert.Equal("Error in saveStringToFile.", Messages.Single().Split(vbCr)(0))
         Assert.Equal("a_b", validateFilename("a/b"))
+        File.Delete(list)
+        Answers.Enqueue("Save|" & list)
+        Assert.True(saveStringToFileShowSaveDialog("c", "list"))
+        Assert.Equal("c" & vbLf, File.ReadAllText(list))
     End Sub
 
     <Fact>
