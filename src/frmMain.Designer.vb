@@ -48,7 +48,7 @@ Partial Class frmMain
         Me.tpSource = New System.Windows.Forms.TabPage()
         Me.btnSourceSaveToFile = New System.Windows.Forms.Button()
         Me.chkSourceEnableWordWrap = New System.Windows.Forms.CheckBox()
-        Me.btnSourceCopyToClipBorad = New System.Windows.Forms.Button()
+        Me.btnSourceCopyToClipboard = New System.Windows.Forms.Button()
         Me.txtSourcePageSource = New System.Windows.Forms.TextBox()
         Me.lblSourceURL = New System.Windows.Forms.Label()
         Me.tpAbout = New System.Windows.Forms.TabPage()
@@ -329,7 +329,7 @@ Partial Class frmMain
         '
         Me.tpSource.Controls.Add(Me.btnSourceSaveToFile)
         Me.tpSource.Controls.Add(Me.chkSourceEnableWordWrap)
-        Me.tpSource.Controls.Add(Me.btnSourceCopyToClipBorad)
+        Me.tpSource.Controls.Add(Me.btnSourceCopyToClipboard)
         Me.tpSource.Controls.Add(Me.txtSourcePageSource)
         Me.tpSource.Controls.Add(Me.lblSourceURL)
         Me.tpSource.Location = New System.Drawing.Point(4, 25)
@@ -363,16 +363,16 @@ Partial Class frmMain
         Me.chkSourceEnableWordWrap.Text = "Enable word wrap"
         Me.chkSourceEnableWordWrap.UseVisualStyleBackColor = True
         '
-        'btnSourceCopyToClipBorad
+        'btnSourceCopyToClipboard
         '
-        Me.btnSourceCopyToClipBorad.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSourceCopyToClipBorad.Location = New System.Drawing.Point(1655, 821)
-        Me.btnSourceCopyToClipBorad.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
-        Me.btnSourceCopyToClipBorad.Name = "btnSourceCopyToClipBorad"
-        Me.btnSourceCopyToClipBorad.Size = New System.Drawing.Size(156, 28)
-        Me.btnSourceCopyToClipBorad.TabIndex = 2
-        Me.btnSourceCopyToClipBorad.Text = "Copy to clipboard"
-        Me.btnSourceCopyToClipBorad.UseVisualStyleBackColor = True
+        Me.btnSourceCopyToClipboard.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnSourceCopyToClipboard.Location = New System.Drawing.Point(1655, 821)
+        Me.btnSourceCopyToClipboard.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
+        Me.btnSourceCopyToClipboard.Name = "btnSourceCopyToClipboard"
+        Me.btnSourceCopyToClipboard.Size = New System.Drawing.Size(156, 28)
+        Me.btnSourceCopyToClipboard.TabIndex = 2
+        Me.btnSourceCopyToClipboard.Text = "Copy to clipboard"
+        Me.btnSourceCopyToClipboard.UseVisualStyleBackColor = True
         '
         'txtSourcePageSource
         '
@@ -547,7 +547,7 @@ Partial Class frmMain
     Friend WithEvents btnDataLoadFile As System.Windows.Forms.Button
     Friend WithEvents tcTab As System.Windows.Forms.TabControl
     Friend WithEvents tpSource As System.Windows.Forms.TabPage
-    Friend WithEvents btnSourceCopyToClipBorad As System.Windows.Forms.Button
+    Friend WithEvents btnSourceCopyToClipboard As System.Windows.Forms.Button
     Friend WithEvents txtSourcePageSource As System.Windows.Forms.TextBox
     Friend WithEvents lblSourceURL As System.Windows.Forms.Label
     Friend WithEvents chkSourceEnableWordWrap As System.Windows.Forms.CheckBox

@@ -626,7 +626,7 @@ Public Class frmMain
             Dim sURI As String
             updateStatus("Displaying URIs")
             For Each sURI In sURIS
-                iCount = CountStarstWith(sURI.Trim.ToLower & "://", lstURIs)
+                iCount = CountStartsWith(sURI.Trim.ToLower & "://", lstURIs)
                 If iCount <> 0 Then
                     rtChild = rt.Nodes.Add(sURI & " links : " & iCount)
                     rtChild.Tag = "TITLE"
@@ -1072,7 +1072,7 @@ Public Class frmMain
         txtSourcePageSource.WordWrap = chkSourceEnableWordWrap.Checked
     End Sub
 
-    Private Sub btnSourceCopyToClipBorad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSourceCopyToClipBorad.Click
+    Private Sub btnSourceCopyToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSourceCopyToClipboard.Click
         Try
             If txtSourcePageSource.Text <> "" Then
                 Windows.Forms.Clipboard.SetText(txtSourcePageSource.Text)

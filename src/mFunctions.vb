@@ -135,21 +135,21 @@ Module mFunctions
         CountContains = 0
         For Each l As String In mylist
             ' Both sides are trimmed, and the test is case-sensitive, as in CountEndsWith.
-            ' CountStarstWith lower-cases both sides.
+            ' CountStartsWith lower-cases both sides.
             If l.Trim.Contains(sSearchString.Trim) Then
                 CountContains += 1
             End If
         Next
         Return CountContains
     End Function
-    Public Function CountStarstWith(ByVal sSearchString As String, ByVal mylist As List(Of String)) As Integer
-        CountStarstWith = 0
+    Public Function CountStartsWith(ByVal sSearchString As String, ByVal mylist As List(Of String)) As Integer
+        CountStartsWith = 0
         For Each l As String In mylist
             If l.Trim.ToLower.StartsWith(sSearchString.Trim.ToLower) Then
-                CountStarstWith += 1
+                CountStartsWith += 1
             End If
         Next
-        Return CountStarstWith
+        Return CountStartsWith
     End Function
     Public Function CountEndsWith(ByVal sSearchString As String, ByVal mylist As List(Of String)) As Integer
         CountEndsWith = 0
@@ -163,8 +163,8 @@ Module mFunctions
 
     'Exec file
     Public Sub execFile(ByVal FileName As String, Optional sArguments As String = "")
-        Dim GetCOmmand As New Process
-        With GetCOmmand
+        Dim oProcess As New Process
+        With oProcess
             ' Mono's shell execute on Unix opens no URL or mailto: address, so a target that is not
             ' a file goes to xdg-open as its argument.
             If Environment.OSVersion.Platform = PlatformID.Unix AndAlso Not IO.File.Exists(FileName) Then
@@ -260,14 +260,14 @@ Module mFunctions
         Return saveStringToFile
     End Function
     'Lets the user choose the location to save the file to, a default name can be given
-    Public Function downloadFileChooseSaveLocation(ByVal sURL As String, Optional ByVal sDefailtFileName As String = "") As Boolean
+    Public Function downloadFileChooseSaveLocation(ByVal sURL As String, Optional ByVal sDefaultFileName As String = "") As Boolean
         ' Stays False unless the user confirms and the download succeeds.
         downloadFileChooseSaveLocation = False
         Try
             Dim myFile As New SaveFileDialog
             With myFile
                 .Filter = "All Files|*.*"
-                .FileName = sDefailtFileName
+                .FileName = sDefaultFileName
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     If mFunctions.downloadFileToFilePath(sURL, .FileName) Then
                         downloadFileChooseSaveLocation = True

@@ -18,7 +18,7 @@ Public Class RuleTests
         Assert.Equal("https://a.b.com:8080", getDomain("https://a.b.com:8080/x"))
         Assert.Equal("", getDomain("no url"))
         Assert.Equal(1, CountDomainNameType(".com", New List(Of String) From {"http://a.com/x", "http://a.com:81/", "http://b.org"}))
-        Assert.Equal(2, CountStarstWith("HTTP://", New List(Of String) From {"http://a", " Http://b", "ftp://c"}))
+        Assert.Equal(2, CountStartsWith("HTTP://", New List(Of String) From {"http://a", " Http://b", "ftp://c"}))
     End Sub
 
     <Fact>

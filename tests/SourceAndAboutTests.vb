@@ -8,7 +8,7 @@ Public Class SourceAndAboutTests
         Assert.False(Main.txtSourcePageSource.WordWrap)
         Main.chkSourceEnableWordWrap.Checked = True
         Assert.True(Main.txtSourcePageSource.WordWrap)
-        Click(Main.btnSourceCopyToClipBorad)
+        Click(Main.btnSourceCopyToClipboard)
         Assert.Equal("<html>page</html>", Clipboard.GetText())
         Dim target As String = Path.Combine(Work, "source.txt")
         File.Delete(target)
