@@ -2,7 +2,7 @@ Imports System.Environment
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Windows
 Public Class frmMain
-    Dim mnuStatusBar As New StatusBar
+    Dim sbStatusBar As New StatusBar
     Dim pnlStatusBarPanel As New StatusBarPanel
     Dim mnuRightClick As New ContextMenu
 
@@ -88,7 +88,7 @@ Public Class frmMain
         ' The reference lists must be loaded before populateAbout, which prints their counts.
         sURIS = cURIS.load()
         sTLDS = cTLDS.loadtlds()
-        sCCTLDS = cTLDS.loadtldccs()
+        sCCTLDS = cTLDS.loadcctlds()
 
         mnuGetIP.Text = "&Get IP"
         mnuCopy.Text = "&Copy"
@@ -118,9 +118,9 @@ Public Class frmMain
         mnuRightClick.MenuItems.Add(mnuDownloadURL)
         mnuRightClick.MenuItems.Add(mnuAddToArchive)
 
-        Me.Controls.Add(mnuStatusBar)
-        mnuStatusBar.Panels.Add(pnlStatusBarPanel)
-        mnuStatusBar.ShowPanels = True
+        Me.Controls.Add(sbStatusBar)
+        sbStatusBar.Panels.Add(pnlStatusBarPanel)
+        sbStatusBar.ShowPanels = True
 
         pnlStatusBarPanel.AutoSize = StatusBarPanelAutoSize.Contents
         pnlStatusBarPanel.Text = "Version : " & softwareVersion()
@@ -708,12 +708,12 @@ Public Class frmMain
         'generate link/count
         updateStatus("Displaying links by domain")
         Dim lcData As List(Of linkcount) = countlinks()
-        Dim iMin As Integer = lstLinks.Count
+        Dim iMax As Integer = lstLinks.Count
         ' Counting down from the number of links emits domains in descending order of link count.
         ' No domain can count more links than exist. Example: counts a=5, b=1, c=2 with 6 links
         ' come out as a (5), c (2), b (1). Domains with a count of 0 are never listed. The cost is
         ' links × domains × links.
-        For iL As Integer = iMin To 1 Step -1
+        For iL As Integer = iMax To 1 Step -1
             For Each lNode In lcData
                 If iL = lNode.count Then
                     If lNode.link.Trim <> "" Then
@@ -1580,7 +1580,7 @@ Public Class frmMain
             sTLDS.Add(".mil")
             Return sTLDS
         End Function
-        Public Function loadtldccs() As List(Of String)
+        Public Function loadcctlds() As List(Of String)
             If sCCTLDS IsNot Nothing Then
                 Return sCCTLDS
             End If

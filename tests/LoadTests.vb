@@ -5,7 +5,7 @@ Public Class LoadTests
     Public Sub LoadFileFillsStatisticsAndDataTrees()
         LoadFile(Sample)
         Assert.Equal({"Total links : 6", "Total domains : 3", "URIs/protocols:8 / (12)", "Generic top-level domains : (2 / 20)",
-                      "Country code top-level domains :  (1/" & New frmMain.LSTLDS().loadtldccs().Count & ")", "File extensions (2/41)"},
+                      "Country code top-level domains :  (1/" & New frmMain.LSTLDS().loadcctlds().Count & ")", "File extensions (2/41)"},
                      Main.tvStats.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.Equal({"ftp links : 1", "http links : 4", "https links : 2", "email links : 1"}, Node(Main.tvStats, "URIs").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.Equal("jane@alpha.com", Node(Main.tvStats, "URIs", "email", "jane").Text)

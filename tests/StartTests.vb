@@ -12,7 +12,7 @@ Public Class StartTests
         Assert.Equal(words, Main.cmbStatsFilter.Items.Cast(Of String))
         Dim about As String = Main.txtAboutText.Text
         Assert.Contains("TLDS: (20)" & vbNewLine & ".aero, .asia,", about)
-        Assert.Contains("CCTLDS: (" & New frmMain.LSTLDS().loadtldccs().Count & ")" & vbNewLine & ".ac, .ad,", about)
+        Assert.Contains("CCTLDS: (" & New frmMain.LSTLDS().loadcctlds().Count & ")" & vbNewLine & ".ac, .ad,", about)
         Dim uris As List(Of String) = File.ReadAllLines(Path.Combine(Application.StartupPath, "uris.txt")).ToList()
         uris.Sort()
         Assert.Contains("Supported uris: (" & uris.Count & ")" & vbNewLine & String.Join(", ", uris) & ", ", about)
