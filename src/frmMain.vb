@@ -1,6 +1,4 @@
-Imports System.Environment
 Imports System.Windows.Forms.DataVisualization.Charting
-Imports System.Windows
 Public Class frmMain
     Dim sbStatusBar As New StatusBar
     Dim pnlStatusBarPanel As New StatusBarPanel
@@ -168,10 +166,6 @@ Public Class frmMain
 
         Dim sArgs() As String = System.Environment.GetCommandLineArgs
         Try
-            If sArgs.Count = 0 Then
-                Exit Sub
-            End If
-
             If sArgs.Length = 0 Then
                 Exit Sub
             End If
@@ -819,7 +813,6 @@ Public Class frmMain
         For Each tmpDomain In lstDomains
             Dim o As New linkcount
             o.link = tmpDomain
-            Dim iC As Integer = 0
             For Each tmpLink In lstLinks
                 If tmpLink.Contains(tmpDomain) Then
                     o.count += 1
@@ -1364,7 +1357,7 @@ Public Class frmMain
             Dim tmp As New List(Of String)
             Dim sReader As New IO.StreamReader(sFile)
             Do While sReader.Peek <> -1
-                Dim lstLine As New List(Of String)
+                Dim lstLine As List(Of String)
                 Dim sLine As String = sReader.ReadLine
                 lstLine = getLinks(sLine)
                 For Each link As String In lstLine
@@ -1399,8 +1392,7 @@ Public Class frmMain
             Dim sRdr As New IO.StreamReader(sFile)
             Dim tmp As New List(Of String)
             Do While sRdr.Peek <> -1
-                Dim tmpExtension As String = ""
-                tmpExtension = sRdr.ReadLine
+                Dim tmpExtension As String = sRdr.ReadLine
                 If tmpExtension.Trim <> "" Then
                     Dim bFound As Boolean = True
                     For Each tmpLine As String In tmp
@@ -1451,8 +1443,7 @@ Public Class frmMain
             Dim sRdr As New IO.StreamReader(sFile)
             Dim tmp As New List(Of String)
             Do While sRdr.Peek <> -1
-                Dim tmpExtension As String = ""
-                tmpExtension = sRdr.ReadLine
+                Dim tmpExtension As String = sRdr.ReadLine
                 If tmpExtension.Trim <> "" Then
                     Dim bFound As Boolean = True
                     For Each tmpLine As String In tmp
@@ -1495,7 +1486,7 @@ Public Class frmMain
             Dim sReader As New IO.StreamReader(sFile)
             Dim sContents As String = sReader.ReadToEnd()
             For Each sURI As String In sURIS
-                Dim tmRes As New List(Of String)
+                Dim tmRes As List(Of String)
                 If sURI.Trim.ToLower = "ftp" Then
                     Windows.Forms.Application.DoEvents()
                 End If

@@ -3,9 +3,7 @@ Imports System
 Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
-Imports System.Drawing.Drawing2D
 Imports System.Drawing
-Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 Module mFunctions
     Public bDebug As Boolean = False
@@ -52,7 +50,6 @@ Module mFunctions
     Public Function getMatches(ByVal sText As String, ByVal sRegex As String) As List(Of String)
         Try
             Dim oMReg As New Regex(sRegex, RegexOptions.IgnoreCase)
-            Dim sURI As Match = oMReg.Match(sText)
             Dim myList As New List(Of String)
             ' Gives an empty list when nothing matches. Nothing is returned only when the regex
             ' cannot be built or the matching throws.
