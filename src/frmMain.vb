@@ -154,7 +154,7 @@ Public Class frmMain
 
         Me.chtStats.Series(0).LegendText = "LinkStats"
 
-        tcTab.SelectTab(0)
+        tcTab.SelectTab(tcTabPages.Data)
         btnDataLoadFile.Focus()
 
         chkSourceEnableWordWrap.Checked = True
