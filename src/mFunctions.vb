@@ -34,7 +34,7 @@ Module mFunctions
     Public Function getURI(ByVal sText As String, ByVal sURIType As String) As String
         ' sURIType goes into the pattern unescaped, so it is read as regex: "https?" matches both
         ' schemes. Gives Nothing when no match is found.
-        Return getMatch(sText, sURIType & "://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&amp;\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
+        Return getMatch(sText, sURIType & "://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
     End Function
     'Get one match
     Public Function getMatch(ByVal sText As String, ByVal sRegex As String) As String
@@ -72,11 +72,11 @@ Module mFunctions
     End Function
     'Get a list of links from a string
     Public Function getLinks(ByVal sText As String) As List(Of String)
-        Return mFunctions.getMatches(sText, "http(s)?://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&amp;\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
+        Return mFunctions.getMatches(sText, "http(s)?://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
     End Function
     'Get a a list of URIs of a specific type
     Public Function getURIs(ByVal sText As String, ByVal sURIType As String) As List(Of String)
-        Return getMatches(sText, sURIType & "://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&amp;\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
+        Return getMatches(sText, sURIType & "://([\w+?\.\w+])+([a-zA-Z0-9\~\!\@\#\$\%\^\&\*\(\)_\-\=\+\\\/\?\.\:\;\'\,]*)?")
     End Function
     Public Function getIP(ByVal sURL) As String
         Try
