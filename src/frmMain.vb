@@ -714,12 +714,12 @@ Public Class frmMain
                         Dim rtData As TreeNode = tvData.Nodes.Add(lNode.link & " (" & lNode.count & ")")
                         rtData.Tag = "TITLE"
 
-                        For Each dm In lstLinks
-                            If dm.Trim <> "" Then
-                                If dm.Contains(lNode.link.Trim) Then
+                        For Each sLink In lstLinks
+                            If sLink.Trim <> "" Then
+                                If sLink.Contains(lNode.link.Trim) Then
                                     Try
                                         Dim xNode As TreeNode = New TreeNode
-                                        xNode.Text = dm
+                                        xNode.Text = sLink
                                         xNode.Tag = "URL"
                                         rtData.Nodes.Add(xNode)
                                     Catch ex As Exception
@@ -985,8 +985,8 @@ Public Class frmMain
                 End If
                 If iOptions = PreviewOptions.OpenBrowserInAppBrowser Then
                     ' Yes is the default, so Enter continues to the built-in browser.
-                    Dim x As DialogResult = MessageBox.Show("Some file types might not render properly in the built in browser." & vbNewLine & "Do you want to continue?", "Continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
-                    If x = Windows.Forms.DialogResult.Yes Then
+                    Dim oAnswer As DialogResult = MessageBox.Show("Some file types might not render properly in the built in browser." & vbNewLine & "Do you want to continue?", "Continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                    If oAnswer = Windows.Forms.DialogResult.Yes Then
                         wbPreview.Navigate(node.Text)
                         tcTab.SelectTab(tcTabPages.Browser)
                     End If
@@ -1259,8 +1259,8 @@ Public Class frmMain
     Private Sub btnClearArchive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearArchive.Click
         Try
             ' Cancel is the default button, so pressing Enter does not clear the archive.
-            Dim x As Windows.Forms.DialogResult = MessageBox.Show("Clear archive?", "Clear archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
-            If x = Windows.Forms.DialogResult.OK Then
+            Dim oAnswer As Windows.Forms.DialogResult = MessageBox.Show("Clear archive?", "Clear archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
+            If oAnswer = Windows.Forms.DialogResult.OK Then
                 saveStringToFile("", System.Windows.Forms.Application.StartupPath & "\archive.txt")
                 enableArchiveButton()
             End If

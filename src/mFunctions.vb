@@ -39,9 +39,9 @@ Module mFunctions
     'Get one match
     Public Function getMatch(ByVal sText As String, ByVal sRegex As String) As String
         Dim oMReg As New Regex(sRegex, RegexOptions.IgnoreCase)
-        Dim sURI As Match = oMReg.Match(sText)
-        If sURI.Success Then
-            Return sURI.Value
+        Dim oMatch As Match = oMReg.Match(sText)
+        If oMatch.Success Then
+            Return oMatch.Value
         Else
             Return Nothing
         End If
